@@ -61,7 +61,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         End Sub
 
         Private Shared Function Place(pos As ElementPosition, outer As RectangleF) As RectangleF
-            If pos.Auto Then Return outer
+            If pos.Width = 0 OrElse pos.Height = 0 Then Return outer
             Return New RectangleF(outer.X + pos.X * outer.Width / 100, outer.Y + pos.Y * outer.Height / 100,
                                   pos.Width * outer.Width / 100, pos.Height * outer.Height / 100)
         End Function
@@ -128,7 +128,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             Dim right As Single = ClientSize.Width
             For i As Integer = Series.Count - 1 To 0 Step -1
                 If Not Series(i).Enabled Then Continue For
-                right -= g.MeasureString(Series(i).Name & " ", Font).Width
+                right -= g.MeasureString(Series(i).Name, Font).Width + Font.Height / 2
                 Using b As New SolidBrush(Series(i).Color)
                     g.DrawString(Series(i).Name, Font, b, right, 0)
                 End Using
@@ -218,50 +218,13 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Public ReadOnly Property InnerPlotPosition As New ElementPosition
     End Class
 
-    ''' <summary>Percent of the enclosing rectangle; setting a side places it by hand (Auto off).</summary>
+    ''' <summary>Percent of the enclosing rectangle; with no size set it fills it.</summary>
     Public Class ElementPosition
-        Private x_, y_, width_, height_ As Single
         Public Property Auto As Boolean = True
-
         Public Property X As Single
-            Get
-                Return x_
-            End Get
-            Set(value As Single)
-                x_ = value
-                Auto = False
-            End Set
-        End Property
-
         Public Property Y As Single
-            Get
-                Return y_
-            End Get
-            Set(value As Single)
-                y_ = value
-                Auto = False
-            End Set
-        End Property
-
         Public Property Width As Single
-            Get
-                Return width_
-            End Get
-            Set(value As Single)
-                width_ = value
-                Auto = False
-            End Set
-        End Property
-
         Public Property Height As Single
-            Get
-                Return height_
-            End Get
-            Set(value As Single)
-                height_ = value
-                Auto = False
-            End Set
-        End Property
     End Class
 
     Public Class Axis
