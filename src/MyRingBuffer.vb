@@ -54,16 +54,13 @@ Public Class MyRingBuffer
 
         Public Function GetData(takeOut As Boolean) As Double
             If Count = 0 Then Return 0
+            Dim value As Double = data((oldest + If(takeOut, 0, ReadPos)) Mod MAX_PROT)
             If takeOut Then
-                Dim value As Double = data(oldest)
                 oldest = (oldest + 1) Mod MAX_PROT
                 Count -= 1
-                ReadPos = Math.Max(ReadPos - 1, 0)
-                Return value
             End If
-            Dim current As Double = data((oldest + ReadPos) Mod MAX_PROT)
             ReadPos = Math.Max(ReadPos - 1, 0)
-            Return current
+            Return value
         End Function
     End Class
 End Class
