@@ -415,10 +415,11 @@ Partial Public Class frmRealTimeViewer
         If keychar = Keys.Return Then
             Dim cnt As Integer = CountChar(Me.txtMaxVolt.Text, ".")
 
-            ' AndAlso order matters: CDbl is reached only after the empty and "." checks. The text
+            ' AndAlso order matters: CDbl is reached only after the empty, "." and IsNumeric checks
+            ' (pasted text bypasses the key filter). The text
             ' is accepted only with at most one dot and a value above the current minimum;
             ' anything else restores the last committed value.
-            If cnt <= 1 AndAlso Me.txtMaxVolt.Text <> "" AndAlso Me.txtMaxVolt.Text <> "." AndAlso CDbl(Me.txtMaxVolt.Text) > dblMinVolt Then
+            If cnt <= 1 AndAlso Me.txtMaxVolt.Text <> "" AndAlso Me.txtMaxVolt.Text <> "." AndAlso IsNumeric(Me.txtMaxVolt.Text) AndAlso CDbl(Me.txtMaxVolt.Text) > dblMinVolt Then
                 If 9999 >= CDbl(Me.txtMaxVolt.Text) Then
                     dblMaxVolt = CDbl(Me.txtMaxVolt.Text)
                     Me.txtMaxVolt.Text = Format(dblMaxVolt, strFormat)
@@ -478,7 +479,7 @@ Partial Public Class frmRealTimeViewer
 
         If keychar = Keys.Return Then
             Dim cnt As Integer = CountChar(Me.txtMaxAmp.Text, ".")
-            If cnt <= 1 AndAlso Me.txtMaxAmp.Text <> "" AndAlso Me.txtMaxAmp.Text <> "." AndAlso CDbl(Me.txtMaxAmp.Text) > dblMinCurr Then
+            If cnt <= 1 AndAlso Me.txtMaxAmp.Text <> "" AndAlso Me.txtMaxAmp.Text <> "." AndAlso IsNumeric(Me.txtMaxAmp.Text) AndAlso CDbl(Me.txtMaxAmp.Text) > dblMinCurr Then
                 If 9999 >= CDbl(Me.txtMaxAmp.Text) Then
                     dblMaxCurr = CDbl(Me.txtMaxAmp.Text)
                     Me.txtMaxAmp.Text = Format(dblMaxCurr, strFormat)

@@ -29,6 +29,10 @@ Public Class ViewerControlTests
                        Assert.Equal(-100.0, viewer.ChartRealtime.ChartAreas(0).AxisY.Minimum)
                        Enter(viewer, viewer.txtMaxVolt, "1..5")
                        Assert.Equal("100.0", viewer.txtMaxVolt.Text)
+                       Enter(viewer, viewer.txtMaxVolt, "abc")
+                       Assert.Equal("100.0", viewer.txtMaxVolt.Text)
+                       Enter(viewer, viewer.txtMaxAmp, "1-2")
+                       Assert.Equal("9999.0", viewer.txtMaxAmp.Text)
                        Enter(viewer, viewer.txtMinVolt, "150")
                        Assert.Equal("-100.0", viewer.txtMinVolt.Text)
                        viewer.txtMaxVolt.Text = "7"
