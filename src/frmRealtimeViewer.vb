@@ -403,7 +403,7 @@ Partial Public Class frmRealTimeViewer
 
     End Sub
 
-    Private Sub txtMaxVolt_KeyPress1(sender As Object, e As KeyPressEventArgs) Handles txtMaxVolt.KeyPress
+    Private Sub txtMaxVolt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtMaxVolt.KeyPress
 
         Dim keychar As Short = Asc(e.KeyChar)
         ' Enter is outside the allowed set, so it is marked Handled as well. The commit below
@@ -441,7 +441,7 @@ Partial Public Class frmRealTimeViewer
         Me.txtMaxVolt.Text = Format(dblMaxVolt, strFormat)
     End Sub
 
-    Private Sub txtMinVolt_KeyPress1(sender As Object, e As KeyPressEventArgs) Handles txtMinVolt.KeyPress
+    Private Sub txtMinVolt_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtMinVolt.KeyPress
         Dim keychar As Short = Asc(e.KeyChar)
         If (e.KeyChar < "0"c Or e.KeyChar > "9"c) And e.KeyChar <> vbBack And e.KeyChar <> "." And e.KeyChar <> "-" Then
             e.Handled = True
@@ -471,7 +471,7 @@ Partial Public Class frmRealTimeViewer
         Me.txtMinVolt.Text = Format(dblMinVolt, strFormat)
     End Sub
 
-    Private Sub txtMaxAmp_KeyPress1(sender As Object, e As KeyPressEventArgs) Handles txtMaxAmp.KeyPress
+    Private Sub txtMaxAmp_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtMaxAmp.KeyPress
         Dim keychar As Short = Asc(e.KeyChar)
         If (e.KeyChar < "0"c Or e.KeyChar > "9"c) And e.KeyChar <> vbBack And e.KeyChar <> "." Then
             e.Handled = True
@@ -498,7 +498,7 @@ Partial Public Class frmRealTimeViewer
         Me.txtMaxAmp.Text = Format(dblMaxCurr, strFormat)
     End Sub
 
-    Private Sub txtMinAmp_KeyPress1(sender As Object, e As KeyPressEventArgs) Handles txtMinAmp.KeyPress
+    Private Sub txtMinAmp_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtMinAmp.KeyPress
 
         Dim keychar As Short = Asc(e.KeyChar)
         If (e.KeyChar < "0"c Or e.KeyChar > "9"c) And e.KeyChar <> vbBack And e.KeyChar <> "." And e.KeyChar <> "-" Then
@@ -723,7 +723,7 @@ Partial Public Class frmRealTimeViewer
         dblmeasCurr = curr
         lngmeasTime = time
     End Sub
-    Private Sub Chart1_GetToolTipText(sender As Object, e As System.Windows.Forms.DataVisualization.Charting.ToolTipEventArgs) Handles ChartRealtime.GetToolTipText
+    Private Sub ChartRealtime_GetToolTipText(sender As Object, e As System.Windows.Forms.DataVisualization.Charting.ToolTipEventArgs) Handles ChartRealtime.GetToolTipText
 
         ' Check the chart element that the mouse is on.
         If (e.HitTestResult.ChartElementType = ChartElementType.DataPoint) Then
@@ -744,13 +744,13 @@ Partial Public Class frmRealTimeViewer
 
     End Sub
 
-    Private Sub MenuScale_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
+    Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
         Show_VoltWav()
         ' Written to disk only by the Save in the closed handler.
         My.Settings("RealShowWav") = 0
     End Sub
 
-    Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem8.Click
+    Private Sub ToolStripMenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem8.Click
         Show_CurrWav()
         My.Settings("RealShowWav") = 1
     End Sub

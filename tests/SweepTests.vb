@@ -38,7 +38,7 @@ Public Class SweepTests
                        Dim volt As Series = viewer.ChartRealtime.Series(0)
                        Assert.Equal(4950.0, volt.Points(1).XValue)
                        Dim hit As New HitTestResult With {.ChartElementType = ChartElementType.DataPoint, .Series = volt, .PointIndex = 1}
-                       Invoke(viewer, "Chart1_GetToolTipText", viewer.ChartRealtime, New ToolTipEventArgs(hit))
+                       Invoke(viewer, "ChartRealtime_GetToolTipText", viewer.ChartRealtime, New ToolTipEventArgs(hit))
                        Assert.Equal("経過時間:99,電圧:5", viewer.ToolTip1.GetToolTip(viewer.ChartRealtime))
                    End Sub)
     End Sub

@@ -55,7 +55,7 @@ Friend Module Ui
     ''' <summary>Types text into a range box and presses Enter.</summary>
     Sub Enter(viewer As frmRealTimeViewer, box As TextBox, text As String)
         box.Text = text
-        Invoke(viewer, box.Name & "_KeyPress1", box, New KeyPressEventArgs(ChrW(Keys.Return)))
+        Invoke(viewer, box.Name & "_KeyPress", box, New KeyPressEventArgs(ChrW(Keys.Return)))
     End Sub
 
     Function Points(series As Series) As String
