@@ -672,17 +672,17 @@ Partial Public Class frmRealTimeViewer
 
     Private Sub CmbsecDiv_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CmbsecDiv.SelectedIndexChanged
 
-        Dim index As String = CmbsecDiv.SelectedItem.ToString()
+        Dim strSecDiv As String = CmbsecDiv.SelectedItem.ToString()
 
         ' Only a real change of division restarts the sweep at 5000 and empties the buffer.
         ' Re-selecting the same value keeps the plot.
-        If intTimInterval <> Integer.Parse(index) Then
+        If intTimInterval <> Integer.Parse(strSecDiv) Then
             intProtcnt = MAX_PROT
             RingBuffer.Clear()
             Me.ChartRealtime.Series(0).Points.AddXY(0, Double.NaN)
         End If
 
-        intTimInterval = Integer.Parse(index)
+        intTimInterval = Integer.Parse(strSecDiv)
         ' VB "/" gives a Double that is rounded on assignment. 500 / 10 = 50, while 500 / 200 =
         ' 2.5 becomes 2 (round half to even). This replaces the value set in the field
         ' initialiser.
