@@ -115,7 +115,7 @@ Partial Public Class frmRealTimeViewer
 
         'X軸の目盛り幅
         ChartArea1.AxisX.MajorTickMark.Size = 0
-        ChartArea1.AxisX.Maximum = 5000
+        ChartArea1.AxisX.Maximum = MAX_PROT
         ChartArea1.AxisX.Minimum = 0
 
         ChartArea1.AxisX.ScrollBar.Enabled = False
@@ -136,7 +136,7 @@ Partial Public Class frmRealTimeViewer
         ChartArea1.AxisY.Maximum = 100
         ChartArea1.AxisY.Minimum = 0
 
-        ChartArea1.AxisX.MajorGrid.Interval = 5000
+        ChartArea1.AxisX.MajorGrid.Interval = MAX_PROT
         ChartArea1.AxisY.MajorGrid.Interval = 100
         ChartArea1.AxisY2.MajorGrid.Interval = 100
         ChartArea1.AxisY.MinorTickMark.TickMarkStyle = TickMarkStyle.None
@@ -734,7 +734,7 @@ Partial Public Class frmRealTimeViewer
             Dim time As Long = CInt(500 / intTimInterval)
             Dim index As Integer = e.HitTestResult.PointIndex
             Dim dp As DataVisualization.Charting.DataPoint = e.HitTestResult.Series.Points.Item(index)
-            time = lngmeasTime - CLng((5000 - dp.XValue) / time)
+            time = lngmeasTime - CLng((MAX_PROT - dp.XValue) / time)
             ToolTip1.SetToolTip(ChartRealtime, String.Format("経過時間:{0},{1}:{2}", _
                                                          time, _
                                                          e.HitTestResult.Series.Name, _
