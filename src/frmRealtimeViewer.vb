@@ -332,7 +332,7 @@ Partial Public Class frmRealTimeViewer
             ' Time labels show only while blnMeasFileEna is set or intAppStat is APP_PROGRAM_RUN.
             ' At 10 ms/div with lngmeasTime 12345 they read 12345, 12295 and 12245.
             If frmMain.mfLogData.blnMeasFileEna OrElse frmMain.intAppStat = frmMain.AppStateNum.APP_PROGRAM_RUN Then
-                StripLine1.Text = "" & lngmeasTime & ""
+                StripLine1.Text = lngmeasTime
                 StripLine2.Text = lngmeasTime - intTimInterval * 5
                 StripLine3.Text = lngmeasTime - intTimInterval * 10
             Else
