@@ -55,7 +55,7 @@ Partial Class frmRealTimeViewer
         Me.ColorDialog1 = New System.Windows.Forms.ColorDialog()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
-        Me.chkVoltView = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuWaveSelect = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem8 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem9 = New System.Windows.Forms.ToolStripMenuItem()
@@ -348,16 +348,16 @@ Partial Class frmRealTimeViewer
         '
         'ContextMenuStrip1
         '
-        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.chkVoltView, Me.ToolStripMenuItem2})
+        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuWaveSelect, Me.ToolStripMenuItem2})
         Me.ContextMenuStrip1.Name = "ContextMenuStrip1"
         Me.ContextMenuStrip1.Size = New System.Drawing.Size(125, 48)
         '
-        'chkVoltView
+        'mnuWaveSelect
         '
-        Me.chkVoltView.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem1, Me.ToolStripMenuItem8, Me.ToolStripMenuItem9})
-        Me.chkVoltView.Name = "chkVoltView"
-        Me.chkVoltView.Size = New System.Drawing.Size(124, 22)
-        Me.chkVoltView.Text = "波形選択"
+        Me.mnuWaveSelect.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem1, Me.ToolStripMenuItem8, Me.ToolStripMenuItem9})
+        Me.mnuWaveSelect.Name = "mnuWaveSelect"
+        Me.mnuWaveSelect.Size = New System.Drawing.Size(124, 22)
+        Me.mnuWaveSelect.Text = "波形選択"
         '
         'ToolStripMenuItem1
         '
@@ -465,7 +465,7 @@ Partial Class frmRealTimeViewer
     Friend WithEvents LblVolt As System.Windows.Forms.Label
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents chkVoltView As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuWaveSelect As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem9 As System.Windows.Forms.ToolStripMenuItem
